@@ -1,0 +1,6 @@
+''' <summary>
+''' Inherits Form through its designer partial; unrelated to My.Settings preferences.
+''' </summary>
+Public Class Settings
+
+End Class
