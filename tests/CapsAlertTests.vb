@@ -3,7 +3,7 @@ Public Class CapsAlertTests
     <Fact>
     Public Sub PreferencesHaveTheirDefaultsAndComeBackAfterSaving()
         Dim settingsModule = GetType(Global.CapsAlert.My.MySettings).Assembly.GetType("CapsAlert.My.MySettingsProperty")
-        Dim settings = CType(settingsModule.GetProperty("Settings", Global.System.Reflection.BindingFlags.Static Or Global.System.Reflection.BindingFlags.NonPublic).GetValue(Nothing), Global.CapsAlert.My.MySettings)
+        Dim settings = CType(settingsModule.GetProperty("Settings", Hidden).GetValue(Nothing), Global.CapsAlert.My.MySettings)
         Assert.Same(Global.CapsAlert.My.MySettings.Default, settings)
         Assert.Equal("", settings.Properties("Sound").DefaultValue)
         Assert.Equal("2000", settings.Properties("CheckInteval").DefaultValue)
@@ -24,6 +24,29 @@ Public Class CapsAlertTests
             settings.Sound = sound
             settings.CheckInteval = interval
             settings.StartWithWin = startWithWin
+            settings.Save()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MainFormIsTheSettingsForm()
+        Using form = CreateMainForm("CapsAlert")
+            Assert.IsType(Of Global.CapsAlert.Settings)(form)
+            Assert.Equal("Form2", form.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreferenceChangedWhileRunningIsSavedAtShutdown()
+        Dim settings = Global.CapsAlert.My.MySettings.Default
+        Dim sound = settings.Sound
+        Try
+            settings.Sound = "changed.wav"
+            GetType(Global.CapsAlert.My.MySettings).GetMethod("AutoSaveSettings", Hidden).Invoke(Nothing, {Nothing, EventArgs.Empty})
+            settings.Reload()
+            Assert.Equal("changed.wav", settings.Sound)
+        Finally
+            settings.Sound = sound
             settings.Save()
         End Try
     End Sub
